@@ -13,7 +13,7 @@ Public Form1_Width As String 'フォーム座標
   Public cds As COPYDATASTRUCT
   <VBFixedString(256)> Public cbuff As String
   Private get_last_namber As Integer
-  Private Declare Auto Function FindWindow Lib "user32.dll" (ByVal lpClassName As String, ByVal lpWindowName As String) As IntPtr
+  Private Declare Auto Function FindWindow Lib "user32.dll" (<MarshalAs(UnmanagedType.LPTStr)> ByVal lpClassName As String, <MarshalAs(UnmanagedType.LPTStr)> ByVal lpWindowName As String) As IntPtr
   Private Declare Function SendMessage Lib "user32.dll" Alias "SendMessageA" (ByVal hWnd As IntPtr, ByVal wMsg As Integer, ByVal wParam As IntPtr, ByRef lParam As COPYDATASTRUCT) As IntPtr
   Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
       Label3.Text = ""
@@ -343,6 +343,7 @@ Public Form1_Width As String 'フォーム座標
   End Sub
 
   Private Sub Form1_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
+      If disp_Form1_flag = 0 Then Exit Sub
       disp_Form1_flag = 0
       Form1_Top = Me.Top
       Form1_Left = Me.Left
@@ -526,7 +527,7 @@ Public Form1_Width As String 'フォーム座標
               Hamlog.qsl_c = data_ar(10)     'QSL
           End If
           ' ver 1.15.0 で追加
-          If qsl_sent_mark_flag = "Y" Then
+          If qsl_sent_mark_flag = "Y" And cmmd_flag = 115 Then
               ' A blank call, or a date or time that holds only its separators, means an empty
               ' record, which is never stamped.
               If Trim(Hamlog.call_c) <> "" Then
