@@ -38,8 +38,15 @@ Module Hamlog
         Form1.Label9.Text = Clublog_Label9_Text_str
         Form1.Label5.Text = QRZcom_Label5_Text_str
         Form1.Label6.Text = LoTW_Label6_Text_str
-        Form1.Label14.Text = Trim(eQSLcc_Label14_Text_str & "  " & HRDLOGnet_Label14_Text_str & "  " & Clublog_Label14_Text_str & "  " & QRZcom_Label14_Text_str & "  " & LoTW_Label14_Text_str)
-        Form1.Label14.ForeColor = Color.Blue
+        ' Label14 には NG になった転送先のメッセージを表示
+        tmp = ""
+        If eQSLcc_Label13_Text_str = "NG" Then tmp = tmp & eQSLcc_Label14_Text_str & "  "
+        If HRDLOGnet_Label8_Text_str = "NG" Then tmp = tmp & HRDLOGnet_Label14_Text_str & "  "
+        If Clublog_Label9_Text_str = "NG" Then tmp = tmp & Clublog_Label14_Text_str & "  "
+        If QRZcom_Label5_Text_str = "NG" Then tmp = tmp & QRZcom_Label14_Text_str & "  "
+        If LoTW_Label6_Text_str = "NG" Then tmp = tmp & LoTW_Label14_Text_str & "  "
+        Form1.Label14.Text = Trim(tmp)
+        Form1.Label14.ForeColor = Color.Red
         Form1.Refresh()
     End Sub
 

@@ -10,6 +10,6 @@ Module send2QRZcom
         Dim code As Integer
         Dim res As String = http_post(QRZcom_url, code, "KEY", QRZcomLogbook_API_key, "ACTION", "INSERT", "ADIF", rec)
         send_QRZcom = InStr(res, "RESULT=OK") > 0
-        set_status(send_QRZcom, "QRZ.com", pick(res, "REASON=([^&]*)"), QRZcom_Label5_Text_str, QRZcom_Label14_Text_str)
+        set_status(send_QRZcom, "QRZ.com", pick(res, "REASON=([^&]*)|^RESULT=OK"), QRZcom_Label5_Text_str, QRZcom_Label14_Text_str)
     End Function
 End Module

@@ -8,7 +8,7 @@ export LD_LIBRARY_PATH=$PWD/stubs/user32 MONO_IOMAP=all STUBS=$PWD/stubs TQSL_DA
 if [ -z "$DISPLAY" ]; then
   Xvfb :77 -screen 0 1024x768x24 -nolisten tcp & export DISPLAY=:77
   sleep 2
-  openbox & sleep 1
+  openbox >/dev/null 2>&1 & sleep 1
 fi
 python3 stubs/logbooks/server.py 8766 stubs/logbooks/accounts.txt "$TQSL_DATA" 2>/dev/null &
 trap 'kill $(jobs -p) 2>/dev/null' EXIT
