@@ -510,10 +510,9 @@ Public Form1_Width As String 'フォーム座標
       If m.Msg = &H4A Then 'WM_COPYDATA
           thwCds = Marshal.PtrToStructure(m.LParam, GetType(COPYDATASTRUCT))
           Hamlog.tmp_thw = thwCds.lpData
-          Dim data_s As String = Hamlog.tmp_thw
           ' Fields are separated by CR, and each field after the split starts with the LF of the
           ' CRLF. Index 0 is the record number, and 1 to 14 are the record fields.
-          Dim data_ar As String() = data_s.Split(vbCr)
+          Dim data_ar As String() = Hamlog.tmp_thw.Split(vbCr)
           thw_last_QSO_str = Hamlog.tmp_thw 'データーをQRZ.com LogBook へ渡す為 Global にエクスポート
           ' Only call, date, time and QSL are taken from a 115 reply. The stamping below uses
           ' them.
